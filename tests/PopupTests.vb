@@ -1,0 +1,68 @@
+''' <summary>Jobs 3 to 6, in a browser through the example host page.</summary>
+Public Class PopupTests
+    Implements IClassFixture(Of Browser)
+
+    Private ReadOnly browser As Browser
+    Private ReadOnly driver As ChromeDriver
+
+    Public Sub New(browser As Browser)
+        Me.browser = browser
+        driver = browser.Driver
+        browser.OpenPopup()
+    End Sub
+
+    <Fact>
+    Public Sub InTheAppsPopupTheLoadingPanelIsHiddenAndTheControlsShown()
+        Assert.True(driver.FindElement(By.Id("PauseButton")).Displayed)
+        Assert.True(driver.FindElement(By.Id("ScanButton")).Displayed)
+        Assert.True(driver.FindElement(By.Id("CloseButton")).Displayed)
+        driver.SwitchTo().DefaultContent().SwitchTo().Frame("shell_frame")
+        Assert.False(driver.FindElement(By.Id("loadingPanel")).Displayed)
+    End Sub
+
+    <Fact>
+    Public Sub PauseThenPlay()
+        Dim button = driver.FindElement(By.Id("PauseButton"))
+        Assert.Equal("playing", browser.Player("state"))
+
+        button.Click()
+        Assert.Equal("Play", button.Text)
+        Assert.Equal("paused", browser.Player("state"))
+
+        button.Click()
+        Assert.Equal("Pause", button.Text)
+        Assert.Equal("playing", browser.Player("state"))
+    End Sub
+
+    <Fact>
+    Public Sub ScanAheadThenResumeNormalSpeed()
+        Dim button = driver.FindElement(By.Id("ScanButton"))
+        Assert.Equal("normal speed", browser.Player("speed"))
+
+        button.Click()
+        Assert.Equal("Resume Normal Speed", button.Text)
+        Assert.Equal("scanning", browser.Player("speed"))
+
+        button.Click()
+        Assert.Equal("Scan Ahead", button.Text)
+        Assert.Equal("normal speed", browser.Player("speed"))
+    End Sub
+
+    <Fact>
+    Public Sub CloseClosesTheRecordingAndThePopup()
+        ' The postback that follows Close replaces the player, so the test notes what the player
+        ' showed right after closeRecording, and marks this copy of the page.
+        driver.ExecuteScript("window.beforePostback = true; var player = frames['remotesession_frame'], close = player.closeRecording;" &
+                             "player.closeRecording = function () { close(); top.closedPlayerState = player.document.getElementById('state').textContent; };")
+
+        driver.FindElement(By.Id("CloseButton")).Click()
+
+        driver.SwitchTo().DefaultContent()
+        Assert.Equal("closed", CStr(driver.ExecuteScript("return window.closedPlayerState;")))
+        Assert.False(driver.FindElement(By.Id("popup")).Displayed)
+        driver.SwitchTo().Frame("popup")
+        browser.WaitFor(Function() CBool(driver.ExecuteScript("return document.readyState == 'complete' && !window.beforePostback;")))
+        Assert.Equal("42", browser.Player("recording"))
+    End Sub
+
+End Class
