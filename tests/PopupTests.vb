@@ -20,32 +20,28 @@ Public Class PopupTests
         Assert.False(driver.FindElement(By.Id("loadingPanel")).Displayed)
     End Sub
 
+    ''' <summary>Clicks the button twice: it reads toggledText and the player shows toggledShown, then both go back.</summary>
+    Private Sub AssertToggles(buttonId As String, playerField As String, text As String, shown As String, toggledText As String, toggledShown As String)
+        Dim button = driver.FindElement(By.Id(buttonId))
+        Assert.Equal(shown, browser.Player(playerField))
+
+        button.Click()
+        Assert.Equal(toggledText, button.Text)
+        Assert.Equal(toggledShown, browser.Player(playerField))
+
+        button.Click()
+        Assert.Equal(text, button.Text)
+        Assert.Equal(shown, browser.Player(playerField))
+    End Sub
+
     <Fact>
     Public Sub PauseThenPlay()
-        Dim button = driver.FindElement(By.Id("PauseButton"))
-        Assert.Equal("playing", browser.Player("state"))
-
-        button.Click()
-        Assert.Equal("Play", button.Text)
-        Assert.Equal("paused", browser.Player("state"))
-
-        button.Click()
-        Assert.Equal("Pause", button.Text)
-        Assert.Equal("playing", browser.Player("state"))
+        AssertToggles("PauseButton", "state", "Pause", "playing", "Play", "paused")
     End Sub
 
     <Fact>
     Public Sub ScanAheadThenResumeNormalSpeed()
-        Dim button = driver.FindElement(By.Id("ScanButton"))
-        Assert.Equal("normal speed", browser.Player("speed"))
-
-        button.Click()
-        Assert.Equal("Resume Normal Speed", button.Text)
-        Assert.Equal("scanning", browser.Player("speed"))
-
-        button.Click()
-        Assert.Equal("Scan Ahead", button.Text)
-        Assert.Equal("normal speed", browser.Player("speed"))
+        AssertToggles("ScanButton", "speed", "Scan Ahead", "normal speed", "Resume Normal Speed", "scanning")
     End Sub
 
     <Fact>
