@@ -1,4 +1,4 @@
-''' <summary>Jobs 1 and 2 and the postback, over HTTP.</summary>
+''' <summary>The page over HTTP: the framed recording, the sign-in check and the postback.</summary>
 Public Class PageTests
 
     Private Shared Function Text(answer As HttpResponseMessage) As String

@@ -1,4 +1,4 @@
-''' <summary>Jobs 3 to 6, in a browser through the example host page.</summary>
+''' <summary>The popup's controls in a browser, through the example host page.</summary>
 Public Class PopupTests
     Implements IClassFixture(Of Browser)
 
