@@ -43,8 +43,7 @@ Partial Public Class admin_remotesessions_playrecordingshell_aspx
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control2() As LiteralControl
-        Dim literal As New LiteralControl(vbCrLf & vbCrLf & "<html xmlns=""http://www.w3.org/1999/xhtml"">" & vbCrLf)
-        Return literal
+        Return New LiteralControl(vbCrLf & vbCrLf & "<html xmlns=""http://www.w3.org/1999/xhtml"">" & vbCrLf)
     End Function
 
     <DebuggerNonUserCode()>
@@ -58,14 +57,12 @@ Partial Public Class admin_remotesessions_playrecordingshell_aspx
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control5() As LiteralControl
-        Dim literal As New LiteralControl(vbCrLf & "        <script type=""text/javascript"" src=""/App_JScript/jquery-3.4.1.min.js""></script>" & vbCrLf & "    ")
-        Return literal
+        Return New LiteralControl(vbCrLf & "        <script type=""text/javascript"" src=""/App_JScript/jquery-3.4.1.min.js""></script>" & vbCrLf & "    ")
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control7() As LiteralControl
-        Dim literal As New LiteralControl("Passwordstate")
-        Return literal
+        Return New LiteralControl("Passwordstate")
     End Function
 
     <DebuggerNonUserCode()>
@@ -96,7 +93,7 @@ Partial Public Class admin_remotesessions_playrecordingshell_aspx
         ' read the buttons' innerText, so 'Pause' and 'Scan Ahead' must match the Text set on
         ' PauseButton and ScanButton exactly. The framed document must define pauseRecording,
         ' playRecording, scanMode and closeRecording.
-        Dim literal As New LiteralControl(vbCrLf &
+        Return New LiteralControl(vbCrLf &
             "    <style type=""text/css"">" & vbCrLf &
             "    html, body, form" & vbCrLf &
             "    {" & vbCrLf &
@@ -171,7 +168,6 @@ Partial Public Class admin_remotesessions_playrecordingshell_aspx
             "    }" & vbCrLf &
             vbCrLf &
             "</script>" & vbCrLf)
-        Return literal
     End Function
 
     <DebuggerNonUserCode()>
@@ -203,14 +199,12 @@ Partial Public Class admin_remotesessions_playrecordingshell_aspx
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control9() As LiteralControl
-        Dim literal As New LiteralControl(vbCrLf & "<body>" & vbCrLf & "    ")
-        Return literal
+        Return New LiteralControl(vbCrLf & "<body>" & vbCrLf & "    ")
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control10() As LiteralControl
-        Dim literal As New LiteralControl(vbCrLf & "    ")
-        Return literal
+        Return New LiteralControl(vbCrLf & "    ")
     End Function
 
     <DebuggerNonUserCode()>
@@ -225,17 +219,15 @@ Partial Public Class admin_remotesessions_playrecordingshell_aspx
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control11() As LiteralControl
-        Dim literal As New LiteralControl(vbCrLf & "    <div id=""outerPageContainer"" class=""outerPageContainer"">" & vbCrLf & "    ")
-        Return literal
+        Return New LiteralControl(vbCrLf & "    <div id=""outerPageContainer"" class=""outerPageContainer"">" & vbCrLf & "    ")
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control12() As LiteralControl
-        Dim literal As New LiteralControl(vbCrLf &
+        Return New LiteralControl(vbCrLf &
             "    <div id=""innerPageContainer"" class=""innerPageContainer"" style=""overflow: visible;"">" & vbCrLf &
             "        <div id=""paddingContainer"" class=""paddingContainer"" style=""padding-bottom"">" & vbCrLf &
             "        <div class=""title"">")
-        Return literal
     End Function
 
     <DebuggerNonUserCode()>
@@ -251,11 +243,10 @@ Partial Public Class admin_remotesessions_playrecordingshell_aspx
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control13() As LiteralControl
-        Dim literal As New LiteralControl("&nbsp;Play Session Recording</div> " & vbCrLf &
+        Return New LiteralControl("&nbsp;Play Session Recording</div> " & vbCrLf &
             "        <div class=""line"" style=""width: 100%;""></div>  " & vbCrLf &
             vbCrLf &
             "        ")
-        Return literal
     End Function
 
     <DebuggerNonUserCode()>
@@ -273,13 +264,12 @@ Partial Public Class admin_remotesessions_playrecordingshell_aspx
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control14() As LiteralControl
-        Dim literal As New LiteralControl("  " & vbCrLf &
+        Return New LiteralControl("  " & vbCrLf &
             vbCrLf &
             "        </div>" & vbCrLf &
             "        <br /><br />" & vbCrLf &
             "        </div>" & vbCrLf &
             "    ")
-        Return literal
     End Function
 
     <DebuggerNonUserCode()>
@@ -298,10 +288,8 @@ Partial Public Class admin_remotesessions_playrecordingshell_aspx
         Dim parser As IParserAccessor
         ' Width and height are both 100%, so the frame's 100% height has a sized ancestor. This
         ' works together with the html, body and form rule in the inline style.
-        Dim size As Unit = New Unit(100.0R, UnitType.Percentage)
-        panel.Width = size
-        size = New Unit(100.0R, UnitType.Percentage)
-        panel.Height = size
+        panel.Width = New Unit(100.0R, UnitType.Percentage)
+        panel.Height = New Unit(100.0R, UnitType.Percentage)
         panel.CssClass = "mainPanel"
         openingLiteral = __BuildControl__control12()
         parser = panel
@@ -319,12 +307,11 @@ Partial Public Class admin_remotesessions_playrecordingshell_aspx
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control15() As LiteralControl
-        Dim literal As New LiteralControl(vbCrLf &
+        Return New LiteralControl(vbCrLf &
             "    </div>" & vbCrLf &
             "        <div class=""popupFooter"" id=""popupFooter"" style=""display: none;"">" & vbCrLf &
             "            <p id=""fileInfo"" style=""float: left; margin-top: -3px; padding-left: 20px;""></p>" & vbCrLf &
             "            ")
-        Return literal
     End Function
 
     <DebuggerNonUserCode()>
@@ -344,8 +331,7 @@ Partial Public Class admin_remotesessions_playrecordingshell_aspx
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control16() As LiteralControl
-        Dim literal As New LiteralControl(vbCrLf & "            ")
-        Return literal
+        Return New LiteralControl(vbCrLf & "            ")
     End Function
 
     <DebuggerNonUserCode()>
@@ -363,8 +349,7 @@ Partial Public Class admin_remotesessions_playrecordingshell_aspx
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control17() As LiteralControl
-        Dim literal As New LiteralControl(vbCrLf & "            ")
-        Return literal
+        Return New LiteralControl(vbCrLf & "            ")
     End Function
 
     <DebuggerNonUserCode()>
@@ -385,8 +370,7 @@ Partial Public Class admin_remotesessions_playrecordingshell_aspx
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control18() As LiteralControl
-        Dim literal As New LiteralControl(vbCrLf & "        </div>" & vbCrLf)
-        Return literal
+        Return New LiteralControl(vbCrLf & "        </div>" & vbCrLf)
     End Function
 
     <DebuggerNonUserCode()>
@@ -434,8 +418,7 @@ Partial Public Class admin_remotesessions_playrecordingshell_aspx
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control19() As LiteralControl
-        Dim literal As New LiteralControl(vbCrLf & "</body>" & vbCrLf & "</html>")
-        Return literal
+        Return New LiteralControl(vbCrLf & "</body>" & vbCrLf & "</html>")
     End Function
 
     <DebuggerNonUserCode()>
